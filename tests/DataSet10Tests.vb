@@ -141,7 +141,7 @@ Public Class DataSet10Tests
         Dim expected As New List(Of String)
         Dim expectedRows As New List(Of DataRow)
         For Each row As DataRow In New DataRow() {alumno, entrega, libro, prestamo}
-            Dim table As String = If(row Is alumno, "T_Alumnos", If(row Is entrega, "T_Entregas", If(row Is libro, "T_Inventario", "T_Prestamos")))
+            Dim table As String = row.Table.TableName
             expected.AddRange({table & " Changing Add", table & " Changed Add", table & " Deleting Delete", table & " Deleted Delete"})
             expectedRows.AddRange({row, row, row, row})
         Next
